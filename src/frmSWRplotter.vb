@@ -1172,6 +1172,9 @@ Public Class frmSWRplotter
             ' Format text boxes.
             txtLowLimit.Text = Format(limit1, "#.000")
             txtHighLimit.Text = Format(limit2, "#.000")
+            ' A limit changed here clears every plot and leaves a placeholder point in this one, so
+            ' this plot is cleared again without it.
+            ClearPlot(PlotNr, False)
 
             ' Reformat X-axis, based on selected frequency range.
             FormatXaxis(ITU_Region, Band, limit1, limit2)
@@ -1905,7 +1908,7 @@ Public Class frmSWRplotter
 
             End Select
             objSF.Alignment = System.Drawing.StringAlignment.Near
-            ev.Graphics.DrawString(ItemToPrint, printFont, New SolidBrush(PlotColor(PlotNumber)), CSng(xpos), ypos, objSF)
+            PrintString(ev.Graphics, ItemToPrint, printFont, New SolidBrush(PlotColor(PlotNumber)), CSng(xpos), ypos, objSF)
 
         Next FormNr
 
@@ -1924,7 +1927,7 @@ Public Class frmSWRplotter
         ypos = pmbottom - (2 * printFont.Height)
 
         ' Print footer string.
-        ev.Graphics.DrawString(ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
+        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
 
         ' PrintString footer trademark.
         ItemToPrint = String.Concat(MyCopyright, " -- Example Radio Works")
@@ -1940,12 +1943,31 @@ Public Class frmSWRplotter
         ypos = pmbottom - printFont.Height
 
         ' PrintString footer string.
-        ev.Graphics.DrawString(ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
+        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
 
         ' Every call produces exactly one page.
         ev.HasMorePages = False
 
     End Sub 'pd_PrintPage
+
+    ''' <summary>
+    ''' Draw a string on a printed page at (x, y). It is drawn at the origin of a moved page, because
+    ''' Mono's printer graphics take a string's own position in points, not in the page unit.
+    ''' </summary>
+    Private Sub PrintString(ByVal g As Graphics, _
+                            ByVal Text As String, _
+                            ByVal PrintFont As Font, _
+                            ByVal PrintBrush As Brush, _
+                            ByVal x As Single, _
+                            ByVal y As Single, _
+                            ByVal Format As StringFormat)
+
+        Dim state As System.Drawing.Drawing2D.GraphicsState = g.Save()
+        g.TranslateTransform(x, y)
+        g.DrawString(Text, PrintFont, PrintBrush, 0, 0, Format)
+        g.Restore(state)
+
+    End Sub 'PrintString
 
 #End Region
 
