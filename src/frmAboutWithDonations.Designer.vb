@@ -91,7 +91,7 @@ Partial Class frmAboutWithDonations
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Silver
-        Me.ClientSize = New System.Drawing.Size(400, 238)
+        Me.ClientSize = New System.Drawing.Size(400, 250)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblName)
         Me.Controls.Add(Me.lblVersion)

@@ -35,7 +35,7 @@ Partial Class frmHelp
         Me.txtHelp.ReadOnly = True
         Me.txtHelp.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtHelp.Size = New System.Drawing.Size(560, 400)
-        Me.txtHelp.TabIndex = 0
+        Me.txtHelp.TabIndex = 1
         '
         'btnClose
         '
@@ -43,7 +43,7 @@ Partial Class frmHelp
         Me.btnClose.Location = New System.Drawing.Point(254, 422)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(76, 26)
-        Me.btnClose.TabIndex = 1
+        Me.btnClose.TabIndex = 0
         Me.btnClose.Text = "Close"
         Me.btnClose.UseVisualStyleBackColor = True
         '
@@ -53,7 +53,7 @@ Partial Class frmHelp
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Silver
-        Me.ClientSize = New System.Drawing.Size(584, 460)
+        Me.ClientSize = New System.Drawing.Size(584, 480)
         Me.ControlBox = False
         Me.Controls.Add(Me.txtHelp)
         Me.Controls.Add(Me.btnClose)
