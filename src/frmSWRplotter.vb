@@ -1955,16 +1955,16 @@ Public Class frmSWRplotter
     ''' Mono's printer graphics take a string's own position in points, not in the page unit.
     ''' </summary>
     Private Sub PrintString(ByVal g As Graphics, _
-                            ByVal Text As String, _
-                            ByVal PrintFont As Font, _
-                            ByVal PrintBrush As Brush, _
+                            ByVal strText As String, _
+                            ByVal TextFont As Font, _
+                            ByVal TextBrush As Brush, _
                             ByVal x As Single, _
                             ByVal y As Single, _
-                            ByVal Format As StringFormat)
+                            ByVal TextFormat As StringFormat)
 
         Dim state As System.Drawing.Drawing2D.GraphicsState = g.Save()
         g.TranslateTransform(x, y)
-        g.DrawString(Text, PrintFont, PrintBrush, 0, 0, Format)
+        g.DrawString(strText, TextFont, TextBrush, 0, 0, TextFormat)
         g.Restore(state)
 
     End Sub 'PrintString

@@ -75,12 +75,6 @@ Friend NotInheritable Class Driver
         UI(Sub() b.PerformClick())
     End Sub
 
-    ''' <summary> Clicks the button once the timer has enabled it, without waiting for its work. </summary>
-    Friend Sub ClickLater(ByVal b As Button)
-        WaitUntil(Function() b.Enabled)
-        Later(Sub() b.PerformClick())
-    End Sub
-
     Friend Function ToolButton(ByVal Name As String) As ToolStripItem
         Return UI(Function() Main.tsMain.Items(Name))
     End Function
@@ -154,7 +148,10 @@ Friend NotInheritable Class Driver
         Dim watch As Stopwatch = Stopwatch.StartNew()
         Do Until Condition()
             If watch.Elapsed.TotalSeconds > 20 Then
-                Throw New TimeoutException("Condition not met in 20 seconds; open: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name & " " & f.Text & " " & f.Visible & " " & CStr(If(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), "")))))
+                ' Name the open windows, with a message box's text, to tell what the program waits for.
+                Dim open As IEnumerable(Of String) = Application.OpenForms.Cast(Of Form)().Select(
+                    Function(f) f.Name & " '" & f.Text & "' " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))
+                Throw New TimeoutException("Condition not met in 20 seconds; open: " & String.Join(", ", open))
             End If
             Thread.Sleep(50)
         Loop

@@ -42,9 +42,23 @@ Public Class SweepTests
         Using p As New Driver()
             p.ChooseBand(p.Main.btn40m)
             p.UI(Sub() p.Main.NrPoints = 49)
-            p.ClickLater(p.Main.btnStart2)
-            p.ClickLater(p.Main.btnStop)
-            Driver.WaitUntil(Function() p.Main.btnStart2.Enabled)
+            ' Start is pressed from a timer of the test's own when the program's timer is on: a click
+            ' taken inside the program's tick, which holds that timer off, would run the sweep with no
+            ' tick to enable Stop. Stop is pressed from the program's tick once it has enabled it.
+            Dim started, finished As Boolean
+            Dim starter As Timer = p.UI(Function() New Timer With {.Interval = 30})
+            AddHandler starter.Tick, Sub()
+                                         If started OrElse Not p.Main.tmrMain.Enabled Then Exit Sub
+                                         started = True
+                                         starter.Stop()
+                                         p.Main.btnStart2.PerformClick()
+                                         finished = True
+                                     End Sub
+            p.UI(Sub()
+                     AddHandler p.Main.tmrMain.Tick, Sub() If started And Not finished And p.Main.btnStop.Enabled Then p.Main.btnStop.PerformClick()
+                     starter.Start()
+                 End Sub)
+            Driver.WaitUntil(Function() finished)
             Assert.Equal(1, p.Main.chartSWR.Series(1).Points.Count)
             Assert.Equal(0, p.UI(Function() p.Main.lstSWR2.Items.Count))
             Assert.Equal(0, p.PlotCount())

@@ -73,7 +73,7 @@ Public Class ToolStripTests
         Using p As New Driver()
             p.PressTool("tsbtnHelp")
             Dim help As frmHelp = Driver.WaitForm(Of frmHelp)()
-            Assert.Contains("START ANALYSIS", help.txtHelp.Text)
+            Assert.Contains("START ANALYSIS", CStr(help.Invoke(Function() help.txtHelp.Text)))
             help.Invoke(Sub() help.btnClose.PerformClick())
             Driver.WaitUntil(Function() help.IsDisposed)
         End Using
@@ -84,7 +84,8 @@ Public Class ToolStripTests
         Using p As New Driver()
             p.PressTool("tsbtnAbout")
             Dim about As frmAboutWithDonations = Driver.WaitForm(Of frmAboutWithDonations)()
-            Assert.Equal({"SWRplotter", "Version 1.0.0", "Copyright © John Doe, N0CALL"}, {about.lblName.Text, about.lblVersion.Text, about.lblCopyright.Text})
+            Assert.Equal({"SWRplotter", "Version 1.0.0", "Copyright © John Doe, N0CALL"},
+                         about.Invoke(Function() {about.lblName.Text, about.lblVersion.Text, about.lblCopyright.Text}))
             about.Invoke(Sub() about.btnOK.PerformClick())
             Driver.WaitUntil(Function() about.IsDisposed)
         End Using
@@ -102,34 +103,27 @@ Public Class ToolStripTests
 
     <Fact>
     Public Sub ExitSavesTheSetupAndWindowPositionAndEndsTheProgram()
-        Dim p As New Driver()
-        p.UI(Sub()
-                 p.Main.ITU_Region = "3"
-                 p.Main.Location = New Point(40, 30)
-             End Sub)
-        p.PressTool("tsbtnExit")
-        Driver.WaitUntil(Function() p.Main.IsDisposed)
-        Assert.False(comCAT.IsOpen)
-        Assert.Contains("<ITU_Region>3</ITU_Region>", File.ReadAllText(Driver.SetupFile))
-        SWRplotter.My.MySettings.Default.Reload()
-        Assert.Equal(New Point(40, 30), SWRplotter.My.MySettings.Default.MainWindowPosition)
-        p.Dispose()
+        CloseSavesTheSetupAndWindowPosition(Sub(p) p.PressTool("tsbtnExit"), "3", New Point(40, 30))
     End Sub
 
     <Fact>
     Public Sub ClosingTheWindowSavesTheSetupAndWindowPosition()
-        Dim p As New Driver()
-        p.UI(Sub()
-                 p.Main.ITU_Region = "1"
-                 p.Main.Location = New Point(50, 20)
-             End Sub)
-        p.Later(Sub() p.Main.Close())
-        Driver.WaitUntil(Function() p.Main.IsDisposed)
-        Assert.False(comCAT.IsOpen)
-        Assert.Contains("<ITU_Region>1</ITU_Region>", File.ReadAllText(Driver.SetupFile))
-        SWRplotter.My.MySettings.Default.Reload()
-        Assert.Equal(New Point(50, 20), SWRplotter.My.MySettings.Default.MainWindowPosition)
-        p.Dispose()
+        CloseSavesTheSetupAndWindowPosition(Sub(p) p.Later(Sub() p.Main.Close()), "1", New Point(50, 20))
+    End Sub
+
+    Private Shared Sub CloseSavesTheSetupAndWindowPosition(ByVal Close As Action(Of Driver), ByVal Region As String, ByVal Position As Point)
+        Using p As New Driver()
+            p.UI(Sub()
+                     p.Main.ITU_Region = Region
+                     p.Main.Location = Position
+                 End Sub)
+            Close(p)
+            Driver.WaitUntil(Function() p.Main.IsDisposed)
+            Assert.False(comCAT.IsOpen)
+            Assert.Contains("<ITU_Region>" & Region & "</ITU_Region>", File.ReadAllText(Driver.SetupFile))
+            SWRplotter.My.MySettings.Default.Reload()
+            Assert.Equal(Position, SWRplotter.My.MySettings.Default.MainWindowPosition)
+        End Using
     End Sub
 
 End Class
