@@ -14,7 +14,7 @@ Friend NotInheritable Class Driver
     Friend Shared ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
     Friend Shared ReadOnly SetupFile As String = Path.Combine(Folder, "SWRplotter.xml")
 
-    Friend StandIn As Process
+    Friend ReadOnly StandIn As Process
     Friend ReadOnly Main As frmSWRplotter
     Private ReadOnly ProgramThread As Thread
 
@@ -32,7 +32,9 @@ Friend NotInheritable Class Driver
                               "</ITU_Region><PowerLevel>005</PowerLevel><NrPoints>10</NrPoints>" & _
                               "<Timeout>500</Timeout><MaxSWR>5</MaxSWR></Setup></SWRplotter>")
         End If
-        StartStandIn(PowerOff)
+        StandIn = Process.Start(New ProcessStartInfo("mono", "PowerSDR.exe COM3 7.1" & If(PowerOff, " off", "")) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder})
+        StandIn.StandardOutput.ReadLine()
 
         ProgramThread = New Thread(Sub() SWRplotter.My.MyApplication.Main(New String() {}))
         ProgramThread.SetApartmentState(ApartmentState.STA)
@@ -44,15 +46,6 @@ Friend NotInheritable Class Driver
 
         Main = WaitForm(Of frmSWRplotter)()
         WaitUntil(Function() UI(Function() Main.lblStatus.Text <> "<status>"))
-
-    End Sub
-
-    Friend Sub StartStandIn(ByVal PowerOff As Boolean)
-
-        Dim info As New ProcessStartInfo("mono", "PowerSDR.exe COM3 7.1" & If(PowerOff, " off", "")) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder}
-        StandIn = Process.Start(info)
-        StandIn.StandardOutput.ReadLine()
 
     End Sub
 
