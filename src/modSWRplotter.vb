@@ -139,12 +139,13 @@ Module modSWRplotter
         Dim strReply As String = CATcommand(String.Concat("ZZRM8", SEMICOLON), True, intTimeout)
         CATcommand(String.Concat("ZZTU0", SEMICOLON), False, intTimeout)
 
-        If Not strReply.StartsWith("ZZRM8") OrElse Val(Mid(strReply, 6)) < 1.0# Then
+        Dim dblSWR As Double = Val(Mid(strReply, 6))
+        If Not strReply.StartsWith("ZZRM8") OrElse dblSWR < 1.0# Then
             ErrMsg = String.Concat("No valid SWR reading at ", Format(FreqMHz, "#0.000"), " MHz!")
             Return False
         End If
 
-        SWR = Val(Mid(strReply, 6))
+        SWR = dblSWR
         Text = Right(Space(6) & Format(FreqMHz, "#0.000"), 6) & " MHz = " & Right(Space(4) & Format(SWR, "#0.0"), 4) & ":1"
         Return True
 
