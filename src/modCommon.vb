@@ -51,9 +51,18 @@ Module modCommon
         If Immediate Then End
 
         ' Closing the main form runs its FormClosing, which saves the setup data and the window
-        ' position, and ends the program. When its FormClosed calls back here, it is already closed
-        ' and this Close does nothing.
+        ' position. When its FormClosed calls back here, it is already closed and this Close does
+        ' nothing.
         frmSWRplotter.Close()
+
+        ' Mono posts the message loop's quit to the main form's window, which closing has just
+        ' destroyed, and an Application.DoEvents running then drops it (tmrMain_Tick's does, and a
+        ' tick restarts that timer even once the form has closed), so the program stayed now and
+        ' then. With no main form the quit goes to a window that stays, and a timer quicker than
+        ' tmrMain posts it until the message loop has taken it.
+        My.Application.ApplicationContext.MainForm = Nothing
+        Dim tmrQuit As New Timer With {.Interval = 10, .Enabled = True}
+        AddHandler tmrQuit.Tick, Sub() Application.ExitThread()
 
     End Sub 'ExitProgram
 

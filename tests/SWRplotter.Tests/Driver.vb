@@ -16,7 +16,8 @@ Friend NotInheritable Class Driver
 
     Friend ReadOnly StandIn As Process
     Friend ReadOnly Main As frmSWRplotter
-    Private ReadOnly ProgramThread As Thread
+    ''' <summary> Runs the program's Main; it ends by itself once the program has ended. </summary>
+    Friend ReadOnly ProgramThread As Thread
 
     ''' <param name="Region"> ITU region of the setup file written first; Nothing starts with no setup file. </param>
     ''' <param name="PowerOff"> Start the stand-in powered off. </param>
@@ -41,6 +42,16 @@ Friend NotInheritable Class Driver
         ProgramThread.Start()
 
         Dim about As frmAboutWithDonations = WaitForm(Of frmAboutWithDonations)()
+        ' Mono posts a message loop's quit, with no main form, to its hidden foster window, whose
+        ' messages go to the first thread that used Windows Forms in the process. That window now
+        ' hands them to this program's thread, as when the program runs in its own process.
+        Dim x11 As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
+        Dim instance As Object = x11.GetMethod("GetInstance").Invoke(Nothing, Nothing)
+        Dim foster As Object = x11.Assembly.GetType("System.Windows.Forms.Hwnd").GetMethod("ObjectFromHandle").Invoke(
+            Nothing, New Object() {x11.GetField("FosterParent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)})
+        foster.GetType().GetProperty("Queue").SetValue(foster, x11.GetMethod("ThreadQueue", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(
+            instance, New Object() {ProgramThread}))
+
         about.Invoke(Sub() about.btnOK.PerformClick())
         If Region Is Nothing Then OnSetup(WaitForm(Of frmSetup)())
 
@@ -156,8 +167,7 @@ Friend NotInheritable Class Driver
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
             If ProgramThread.IsAlive AndAlso Not f.IsDisposed Then f.BeginInvoke(Sub() f.Close())
         Next f
-        ' Mono loses the end of a second message loop in one process now and then (its quit goes to
-        ' the first UI thread), so a thread whose forms are all closed may be left waiting.
+        ' A program left waiting, as when a test of its end fails, is aborted.
         WaitUntil(Function() Main.IsDisposed)
         If Not ProgramThread.Join(3000) Then ProgramThread.Abort()
         If Not StandIn.HasExited Then StandIn.Kill()

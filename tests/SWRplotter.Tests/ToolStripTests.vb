@@ -108,7 +108,16 @@ Public Class ToolStripTests
 
     <Fact>
     Public Sub ClosingTheWindowSavesTheSetupAndWindowPosition()
-        CloseSavesTheSetupAndWindowPosition(Sub(p) p.Later(Sub() p.Main.Close()), "1", New Point(50, 20))
+        ' Closed while a sweep runs, whose Application.DoEvents takes the close: the message loop
+        ' reads the quit only after the sweep, with the window gone and, when the sweep ran inside
+        ' a tick, tmrMain restarted.
+        CloseSavesTheSetupAndWindowPosition(Sub(p)
+                                                p.ChooseBand(p.Main.btn40m)
+                                                p.Later(Sub()
+                                                            p.Main.BeginInvoke(Sub() p.Main.Close())
+                                                            p.Main.btnStart1.PerformClick()
+                                                        End Sub)
+                                            End Sub, "1", New Point(50, 20))
     End Sub
 
     Private Shared Sub CloseSavesTheSetupAndWindowPosition(ByVal Close As Action(Of Driver), ByVal Region As String, ByVal Position As Point)
@@ -119,6 +128,8 @@ Public Class ToolStripTests
                  End Sub)
             Close(p)
             Driver.WaitUntil(Function() p.Main.IsDisposed)
+            ' Main returns by itself: the driver aborts the program's thread only after 3 s more.
+            Assert.True(p.ProgramThread.Join(3000), "The program did not end.")
             Assert.False(comCAT.IsOpen)
             Assert.Contains("<ITU_Region>" & Region & "</ITU_Region>", File.ReadAllText(Driver.SetupFile))
             SWRplotter.My.MySettings.Default.Reload()
