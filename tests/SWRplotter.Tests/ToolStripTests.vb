@@ -17,12 +17,12 @@ Public Class ToolStripTests
     <Fact>
     Public Sub PrintGivesAPageForEachPlotWithItsPointsAndTheFooter()
         Using p As Driver = TwoPlots()
-            Dim before As String() = If(Directory.Exists(PdfFolder), Directory.GetFiles(PdfFolder, "*.pdf"), New String() {})
+            Dim before As String() = PdfFiles()
             p.PressTool("tsbtnPrint")
             Driver.Press(Driver.WaitForm(Of Form)(Function(f) f.Text = "Print"), "OK")
             Dim pages As String() = Nothing
             Driver.WaitUntil(Function()
-                                 pages = Directory.GetFiles(PdfFolder, "*.pdf").Except(before).ToArray()
+                                 pages = PdfFiles().Except(before).ToArray()
                                  Return pages.Length = 2 AndAlso pages.All(Function(f) New FileInfo(f).Length > 0)
                              End Function)
             Dim texts As String() = pages.Select(AddressOf PdfText).ToArray()
@@ -34,6 +34,11 @@ Public Class ToolStripTests
             Next text
         End Using
     End Sub
+
+    ''' <summary> The PDFs in ~/PDF, which cups-pdf creates when it writes its first job. </summary>
+    Private Shared Function PdfFiles() As String()
+        Return If(Directory.Exists(PdfFolder), Directory.GetFiles(PdfFolder, "*.pdf"), New String() {})
+    End Function
 
     Private Shared Function PdfText(ByVal FileName As String) As String
         Dim info As New ProcessStartInfo("pdftotext", "-raw """ & FileName & """ -") With {
