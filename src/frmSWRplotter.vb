@@ -46,7 +46,7 @@ Public Class frmSWRplotter
         SaveXMLdata(SetupFileName, dsSetup)
 
         ' Save form settings.
-        My.Settings.MainWindowPosition = Me.Location
+        My.Settings.MainWindowPosition = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location)
         My.Settings.Save()
 
     End Sub 'frmSWRplotter_FormClosing
@@ -1558,7 +1558,7 @@ Public Class frmSWRplotter
                     Else
 
                         ' Data is good--store it in the array.
-                        strItems(0) = Replace(strItems(0), "Plot #", "")
+                        strItems(0) = Replace(strItems(0), "Plot #", "", Compare:=CompareMethod.Text)
                         ' The pattern "Plot [#]#" accepts "Plot #" followed by one digit, in any
                         ' case. Only digits 1 to 5 map to an existing series, so other digits fail
                         ' when plotted and end the load in the Catch. A plot number that appears
@@ -1581,10 +1581,10 @@ Public Class frmSWRplotter
                     Throw New ApplicationException("Invalid frequency range!")
                 End If
 
-                ' This second check looks at dblFreq(intNrPoints - 1), the next-to-last value, and
-                ' its band is the one kept. Band and NrPoints are set before plotting because both
+                ' This second check looks at dblFreq(intNrPoints), the last value, and its band is
+                ' the one kept. Band and NrPoints are set before plotting because both
                 ' setters clear every plot. Plots absent from the file therefore end up empty.
-                strBand = GetBand(dblFreq(intNrPoints - 1))
+                strBand = GetBand(dblFreq(intNrPoints))
 
                 If strBand = "" Then
                     Throw New ApplicationException("Invalid frequency range!")
@@ -1793,6 +1793,12 @@ Public Class frmSWRplotter
             ' dialog size.
             dlg.SetDesktopBounds(wx, wy, 600, 800)
 
+            ' The preview draws its page while it is shown, from the first present plot.
+            Me.PlotNumber = 0
+            Do While Me.PlotNumber < 4 AndAlso Not HavePlot(Me.PlotNumber)
+                Me.PlotNumber += 1
+            Loop
+
         Else
             ' Create a print dialog.
 
@@ -1823,7 +1829,13 @@ Public Class frmSWRplotter
                         pd.Print()
                     End If
                 Next PlotNumber
-            Catch
+            Catch ex As Exception
+
+                MsgBox("Error printing SWR data!" & vbCrLf & _
+                       vbCrLf & _
+                       "ERROR:  " & ex.Message, _
+                       MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
+                       "PRINT ERROR!")
 
             End Try
 
@@ -1862,6 +1874,7 @@ Public Class frmSWRplotter
 
         ' Paint the chart onto the page.
         chartSWR.Printing.PrintPaint(ev.Graphics, rect1)
+        ChartImage.Dispose()
 
         ' Set font.
         printFont = New Font("Arial", 12, FontStyle.Regular)

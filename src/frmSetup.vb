@@ -76,6 +76,11 @@ Public Class frmSetup
         If SaveXMLdata(modSWRplotter.SetupFileName, modSWRplotter.dsSetup, msgtext) Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            MsgBox("Error saving setup data!" & vbCrLf & _
+                   vbCrLf & _
+                   "ERROR:  " & msgtext, _
+                   MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
+                   "SAVE SETUP ERROR!")
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
         Me.Close()

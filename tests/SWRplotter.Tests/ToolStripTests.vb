@@ -50,7 +50,10 @@ Public Class ToolStripTests
 
     <Fact>
     Public Sub PrintPreviewShowsTheChartAndThePoints()
-        Using p As Driver = TwoPlots()
+        Using p As New Driver()
+            p.ChooseBand(p.Main.btn40m)
+            p.Click(p.Main.btnStart2)
+            Driver.WaitUntil(Function() p.ToolButton("tsbtnPreview").Enabled)
             p.PressTool("tsbtnPreview")
             Dim preview As PrintPreviewDialog = Driver.WaitForm(Of PrintPreviewDialog)()
             Dim pages As PreviewPageInfo() = Nothing
@@ -62,13 +65,16 @@ Public Class ToolStripTests
             Dim page As New Bitmap(pages(0).Image)
             Dim curve As Color = PlotColor(1)
             Dim colours As New HashSet(Of Integer)
+            ' Plot 1 is empty: the points in the lower half are plot 2's, in its colour.
+            Dim coloursBelow As New HashSet(Of Integer)
             For y As Integer = 0 To page.Height - 1 Step 2
                 For x As Integer = 0 To page.Width - 1 Step 2
-                    colours.Add(page.GetPixel(x, y).ToArgb())
+                    If y < page.Height \ 2 Then colours.Add(page.GetPixel(x, y).ToArgb()) Else coloursBelow.Add(page.GetPixel(x, y).ToArgb())
                 Next x
             Next y
             Assert.Contains(curve.ToArgb(), colours)
             Assert.Contains(Color.DarkGray.ToArgb(), colours)
+            Assert.Contains(curve.ToArgb(), coloursBelow)
             preview.Invoke(Sub() preview.Close())
         End Using
     End Sub
