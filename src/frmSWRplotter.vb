@@ -482,10 +482,10 @@ Public Class frmSWRplotter
         ' processing of this event is completed.
         tmrMain.Enabled = False
 
-        ' CAToff is True when the power query got a recognised reply. PowerOff is True when that
+        ' CATokay is True when the power query got a recognised reply. PowerOn is True when that
         ' reply reported power on. The chart and the Start buttons below need both True.
-        Dim CAToff As Boolean = False
-        Dim PowerOff As Boolean = False
+        Dim CATokay As Boolean = False
+        Dim PowerOn As Boolean = False
         Dim HaveBand As Boolean = (Band <> "")
         Dim HaveRegion As Boolean = (ITU_Region = "1") Or _
                                     (ITU_Region = "2") Or _
@@ -500,8 +500,8 @@ Public Class frmSWRplotter
                 ' No power query is sent during a sweep, and both flags are forced True. The tick
                 ' can run mid-sweep because AnalyzeSWR calls Application.DoEvents. Skipping the
                 ' query keeps it off the serial link the sweep is using.
-                CAToff = True
-                PowerOff = True
+                CATokay = True
+                PowerOn = True
 
             Else
                 ' Query power state (verifies comm. link is still working).
@@ -511,18 +511,18 @@ Public Class frmSWRplotter
                 ' character makes the link count as not working.
                 If strPowerState Like "ZZPS1" Then
                     ' CAT comm link is working and power is on...
-                    CAToff = True
-                    PowerOff = True
+                    CATokay = True
+                    PowerOn = True
 
                 ElseIf strPowerState Like "ZZPS0" Then
                     ' CAT comm link is working but PowerSDR is off...
-                    CAToff = True
-                    PowerOff = False
+                    CATokay = True
+                    PowerOn = False
 
                 Else
                     ' CAT comm link is not working...
-                    CAToff = False
-                    PowerOff = False
+                    CATokay = False
+                    PowerOn = False
 
                 End If
 
@@ -536,14 +536,14 @@ Public Class frmSWRplotter
                 lblStatus.ForeColor = Color.Black
                 lblStatus.Text = "Analysis in progress...."
 
-            ElseIf Not CAToff Then
+            ElseIf Not CATokay Then
                 ' CAT comm link is off...
 
                 lblStatus.BackColor = Color.Red
                 lblStatus.ForeColor = Color.Yellow
                 lblStatus.Text = "CAT Communications Failure!"
 
-            ElseIf Not PowerOff Then
+            ElseIf Not PowerOn Then
                 ' PowerSDR is off.
 
                 lblStatus.BackColor = Color.Red
@@ -560,38 +560,38 @@ Public Class frmSWRplotter
             End If
 
             ' Set visibility of chart build on program status.
-            chartSWR.ChartAreas(0).Visible = CAToff And _
-                                             PowerOff And _
+            chartSWR.ChartAreas(0).Visible = CATokay And _
+                                             PowerOn And _
                                              HaveBand And _
                                              HaveRegion
 
             ' Enable or disable a Start Analysis button based on program status.
-            btnStart1.Enabled = CAToff And _
-                                PowerOff And _
+            btnStart1.Enabled = CATokay And _
+                                PowerOn And _
                                 HaveBand And _
                                 HaveRegion And _
                                 Not AnalysisInProgress
 
-            btnStart2.Enabled = CAToff And _
-                                PowerOff And _
+            btnStart2.Enabled = CATokay And _
+                                PowerOn And _
                                 HaveBand And _
                                 HaveRegion And _
                                 Not AnalysisInProgress
 
-            btnStart3.Enabled = CAToff And _
-                                PowerOff And _
+            btnStart3.Enabled = CATokay And _
+                                PowerOn And _
                                 HaveBand And _
                                 HaveRegion And _
                                 Not AnalysisInProgress
 
-            btnStart4.Enabled = CAToff And _
-                                PowerOff And _
+            btnStart4.Enabled = CATokay And _
+                                PowerOn And _
                                 HaveBand And _
                                 HaveRegion And _
                                 Not AnalysisInProgress
 
-            btnStart5.Enabled = CAToff And _
-                                PowerOff And _
+            btnStart5.Enabled = CATokay And _
+                                PowerOn And _
                                 HaveBand And _
                                 HaveRegion And _
                                 Not AnalysisInProgress
