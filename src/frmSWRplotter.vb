@@ -767,11 +767,10 @@ Public Class frmSWRplotter
                 ' Selected region.
 
                 propBand = Value
-                Dim strRegion As String = CStr(Value)
 
                 ' Every button was reset to grey above, and only the matching one is highlighted.
                 ' Any text other than these ten band names leaves the band empty.
-                Select Case strRegion
+                Select Case Value
                     Case "160m"
                         btn160m.BackColor = Color.Aquamarine
                     Case "80m"
