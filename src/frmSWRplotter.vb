@@ -1090,12 +1090,12 @@ Public Class frmSWRplotter
         ' Initialize some variables.
         Dim FreqStart As Double
         Dim FreqStep As Double
-        Dim CurrentSWRbandwidth As String = ""
+        Dim CurrentFrequency As String = ""
         Dim CurrentMode As String = ""
-        Dim CurrentPower As String = ""
+        Dim CurrentMeter As String = ""
         Dim CurrentTune As String = ""
         Dim tmpSWR As Double
-        Dim tmpMHz As String
+        Dim tmpSWRstr As String
 
         ' Set flag so that if the analysis is aborted, the code will stop running.
         AnalysisInProgress = True
@@ -1112,17 +1112,17 @@ Public Class frmSWRplotter
         ' and the flag reset below still run because they sit outside the Try.
         Try
             ' Get the Current CAT settings.
-            CurrentSWRbandwidth = CATcommand("ZZFA;", True, intTimeout)
+            CurrentFrequency = CATcommand("ZZFA;", True, intTimeout)
             ' Each reply gets a trailing ";" if it lacks one, so the four replies can be joined
             ' into one command string when the settings are restored at the end. An empty reply
             ' becomes a bare ";".
-            If Microsoft.VisualBasic.Right(CurrentSWRbandwidth, 1) <> ";" Then CurrentSWRbandwidth &= ";"
+            If Microsoft.VisualBasic.Right(CurrentFrequency, 1) <> ";" Then CurrentFrequency &= ";"
 
             CurrentMode = CATcommand("ZZMD;", True, intTimeout)
             If Microsoft.VisualBasic.Right(CurrentMode, 1) <> ";" Then CurrentMode &= ";"
 
-            CurrentPower = CATcommand("ZZMT;", True, intTimeout)
-            If Microsoft.VisualBasic.Right(CurrentPower, 1) <> ";" Then CurrentPower &= ";"
+            CurrentMeter = CATcommand("ZZMT;", True, intTimeout)
+            If Microsoft.VisualBasic.Right(CurrentMeter, 1) <> ";" Then CurrentMeter &= ";"
 
             CurrentTune = CATcommand("ZZTO;", True, intTimeout)
             If Microsoft.VisualBasic.Right(CurrentTune, 1) <> ";" Then CurrentTune &= ";"
@@ -1184,14 +1184,14 @@ Public Class frmSWRplotter
                          False, 1)
 
             ' Retrieve SWR data points at start of plot (hit both extreme bandwidth limits).
-            tmpMHz = "" 'Clear print string.
+            tmpSWRstr = "" 'Clear print string.
             ' The end points are taken 0.000001 MHz inside the range, so 7.000 becomes 7.000001.
             ' The chart X value keeps the offset. btnSave_Click formats X with "#0.000", so the
             ' saved file shows 7.000.
             FreqStart = limit1 + 0.000001
             If GetSWR(FreqStart, _
                       tmpSWR, _
-                      tmpMHz, _
+                      tmpSWRstr, _
                       ErrMsg) Then
 
                 ' Plot the new point.
@@ -1201,11 +1201,11 @@ Public Class frmSWRplotter
                 Select Case PlotNr
                     ' Each measured point adds one chart point and one line to the matching list,
                     ' which the printout reads back.
-                    Case 0 : lstSWR1.Items.Add(tmpMHz)
-                    Case 1 : lstSWR2.Items.Add(tmpMHz)
-                    Case 2 : lstSWR3.Items.Add(tmpMHz)
-                    Case 3 : lstSWR4.Items.Add(tmpMHz)
-                    Case 4 : lstSWR5.Items.Add(tmpMHz)
+                    Case 0 : lstSWR1.Items.Add(tmpSWRstr)
+                    Case 1 : lstSWR2.Items.Add(tmpSWRstr)
+                    Case 2 : lstSWR3.Items.Add(tmpSWRstr)
+                    Case 3 : lstSWR4.Items.Add(tmpSWRstr)
+                    Case 4 : lstSWR5.Items.Add(tmpSWRstr)
                 End Select
 
 
@@ -1233,7 +1233,7 @@ Public Class frmSWRplotter
             Do While AnalysisInProgress And (FreqStart <= limit2 - FreqStep)
                 If GetSWR(FreqStart, _
                           tmpSWR, _
-                          tmpMHz, _
+                          tmpSWRstr, _
                           ErrMsg) Then
 
                     ' Plot the new point if the plot is enabled.
@@ -1241,11 +1241,11 @@ Public Class frmSWRplotter
 
                     ' Print value.
                     Select Case PlotNr
-                        Case 0 : lstSWR1.Items.Add(tmpMHz)
-                        Case 1 : lstSWR2.Items.Add(tmpMHz)
-                        Case 2 : lstSWR3.Items.Add(tmpMHz)
-                        Case 3 : lstSWR4.Items.Add(tmpMHz)
-                        Case 4 : lstSWR5.Items.Add(tmpMHz)
+                        Case 0 : lstSWR1.Items.Add(tmpSWRstr)
+                        Case 1 : lstSWR2.Items.Add(tmpSWRstr)
+                        Case 2 : lstSWR3.Items.Add(tmpSWRstr)
+                        Case 3 : lstSWR4.Items.Add(tmpSWRstr)
+                        Case 4 : lstSWR5.Items.Add(tmpSWRstr)
                     End Select
 
                     ' Refresh screen.
@@ -1282,18 +1282,18 @@ Public Class frmSWRplotter
             ' thrown into the Catch.
             If GetSWR(FreqStart, _
                       tmpSWR, _
-                      tmpMHz) Then
+                      tmpSWRstr) Then
 
                 ' Plot the new point.
                 chartSWR.Series(PlotNr).Points.AddXY(FreqStart, tmpSWR)
 
                 ' Print value.
                 Select Case PlotNr
-                    Case 0 : lstSWR1.Items.Add(tmpMHz)
-                    Case 1 : lstSWR2.Items.Add(tmpMHz)
-                    Case 2 : lstSWR3.Items.Add(tmpMHz)
-                    Case 3 : lstSWR4.Items.Add(tmpMHz)
-                    Case 4 : lstSWR5.Items.Add(tmpMHz)
+                    Case 0 : lstSWR1.Items.Add(tmpSWRstr)
+                    Case 1 : lstSWR2.Items.Add(tmpSWRstr)
+                    Case 2 : lstSWR3.Items.Add(tmpSWRstr)
+                    Case 3 : lstSWR4.Items.Add(tmpSWRstr)
+                    Case 4 : lstSWR5.Items.Add(tmpSWRstr)
                 End Select
 
                 ' Refresh screen.
@@ -1318,10 +1318,10 @@ Public Class frmSWRplotter
         End Try
 
         ' Restore the original CAT settings.
-        CATcommand(CurrentPower & _
+        CATcommand(CurrentMeter & _
                    CurrentTune & _
                    CurrentMode & _
-                   CurrentSWRbandwidth, _
+                   CurrentFrequency, _
                    False, _
                    intTimeout)
 
