@@ -505,7 +505,7 @@ Public Class frmSWRplotter
 
             Else
                 ' Query power state (verifies comm. link is still working).
-                Dim strPowerState As String = CATcommand("ZZPS;", True, CInt(Timeout))
+                Dim strPowerState As String = CATcommand("ZZPS;", True, Timeout)
 
                 ' Like with no wildcards requires the whole reply to equal "ZZPS1"; any extra
                 ' character makes the link count as not working.
@@ -839,7 +839,7 @@ Public Class frmSWRplotter
             ' while NrPoints is above 1. A full sweep adds about NrPoints + 1 points. Points whose
             ' GetSWR call failed are skipped, so a sweep with failures can end below NrPoints and
             ' not count as a plot.
-            Return CBool(chartSWR.Series(PlotNr).Points.Count >= NrPoints)
+            Return chartSWR.Series(PlotNr).Points.Count >= NrPoints
 
         End Get
     End Property 'HavePlot
@@ -1868,18 +1868,14 @@ Public Class frmSWRplotter
         ' inches.
         rect1 = New Rectangle(New Point(CInt(pmleft), CInt(pmtop)), chartSWR.Size)
 
-        ' Create a bitmap of the chart.
-        Dim ChartImage As New Bitmap(chartSWR.Width, chartSWR.Height)
-
         ' Paint the chart onto the page.
         chartSWR.Printing.PrintPaint(ev.Graphics, rect1)
-        ChartImage.Dispose()
 
         ' Set font.
         printFont = New Font("Arial", 12, FontStyle.Regular)
 
         ' Set the distance from the top of the page to the print area, including 2 blank lines.
-        ystart = CInt(CSng(pmtop + chartSWR.Height + (2 * printFont.Height)))
+        ystart = CInt(pmtop + chartSWR.Height + (2 * printFont.Height))
 
         ' Get the number of items in the selected plot's list.
         Dim ItemCount As Integer
@@ -1892,10 +1888,10 @@ Public Class frmSWRplotter
         End Select
 
         ' Set Y position.
-        For FormNr As Integer = 0 To ItemCount - 1
+        For ItemNr As Integer = 0 To ItemCount - 1
 
             ' Set x position.
-            If FormNr < 25 Then
+            If ItemNr < 25 Then
                 ' Up to 50 lines fit. Items 0 to 24 go in a left column at 2.5 times the left
                 ' margin. Later items go in a column at 2 times the left margin plus half the
                 ' printable width, with rows repeating every 25. With margins at 100 and 750, the
@@ -1903,26 +1899,26 @@ Public Class frmSWRplotter
                 xpos = CSng(2.5 * pmleft)
 
             Else
-                xpos = CSng(2 * pmleft) + ((pmright - pmleft) / 2)
+                xpos = 2 * pmleft + ((pmright - pmleft) / 2)
 
             End If
 
             ' Set y position.
-            ypos = ystart + ((FormNr Mod 25) * printFont.Height)
+            ypos = ystart + ((ItemNr Mod 25) * printFont.Height)
 
             ' Print the data.
             Select Case PlotNumber
-                Case 0 : ItemToPrint = CStr(lstSWR1.Items.Item(FormNr))
-                Case 1 : ItemToPrint = CStr(lstSWR2.Items.Item(FormNr))
-                Case 2 : ItemToPrint = CStr(lstSWR3.Items.Item(FormNr))
-                Case 3 : ItemToPrint = CStr(lstSWR4.Items.Item(FormNr))
-                Case 4 : ItemToPrint = CStr(lstSWR5.Items.Item(FormNr))
+                Case 0 : ItemToPrint = CStr(lstSWR1.Items.Item(ItemNr))
+                Case 1 : ItemToPrint = CStr(lstSWR2.Items.Item(ItemNr))
+                Case 2 : ItemToPrint = CStr(lstSWR3.Items.Item(ItemNr))
+                Case 3 : ItemToPrint = CStr(lstSWR4.Items.Item(ItemNr))
+                Case 4 : ItemToPrint = CStr(lstSWR5.Items.Item(ItemNr))
 
             End Select
             objSF.Alignment = System.Drawing.StringAlignment.Near
-            PrintString(ev.Graphics, ItemToPrint, printFont, New SolidBrush(PlotColor(PlotNumber)), CSng(xpos), ypos, objSF)
+            PrintString(ev.Graphics, ItemToPrint, printFont, New SolidBrush(PlotColor(PlotNumber)), xpos, ypos, objSF)
 
-        Next FormNr
+        Next ItemNr
 
         ' Create footer print string.
         ItemToPrint = "SWRplotter.exe by John Doe, N0CALL"
@@ -1939,7 +1935,7 @@ Public Class frmSWRplotter
         ypos = pmbottom - (2 * printFont.Height)
 
         ' Print footer string.
-        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
+        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, xpos, ypos, objSF)
 
         ' PrintString footer trademark.
         ItemToPrint = String.Concat(MyCopyright, " -- Example Radio Works")
@@ -1955,7 +1951,7 @@ Public Class frmSWRplotter
         ypos = pmbottom - printFont.Height
 
         ' PrintString footer string.
-        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, CSng(xpos), CSng(ypos), objSF)
+        PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, xpos, ypos, objSF)
 
         ' Every call produces exactly one page.
         ev.HasMorePages = False
