@@ -478,7 +478,7 @@ Public Class frmSWRplotter
                              ByVal e As System.EventArgs) _
                              Handles tmrMain.Tick
 
-        ' Turn of timer interval so that additional events don't fire until
+        ' Turn off timer interval so that additional events don't fire until
         ' processing of this event is completed.
         tmrMain.Enabled = False
 
@@ -720,7 +720,7 @@ Public Class frmSWRplotter
         End Set
     End Property 'PowerLevel
 
-    ''' <summary> Time, in milliseconds, to wait for CAT serial port match match the command. Thisis saved in the setup file. </summary>
+    ''' <summary> Time, in milliseconds, to wait for the reply to a CAT command. This is saved in the setup file. </summary>
     Friend Property Timeout() As Integer
         Get
             Return CInt(SetupDataParameter("Timeout", ""))
@@ -1937,7 +1937,7 @@ Public Class frmSWRplotter
         ' Print footer string.
         PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, xpos, ypos, objSF)
 
-        ' PrintString footer trademark.
+        ' Create footer trademark string.
         ItemToPrint = String.Concat(MyCopyright, " -- Example Radio Works")
 
         ' Create footer font.
@@ -1950,7 +1950,7 @@ Public Class frmSWRplotter
         xpos = (pmleft + pmright) / 2
         ypos = pmbottom - printFont.Height
 
-        ' PrintString footer string.
+        ' Print footer trademark string.
         PrintString(ev.Graphics, ItemToPrint, printFont, Brushes.Black, xpos, ypos, objSF)
 
         ' Every call produces exactly one page.
