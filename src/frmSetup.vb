@@ -1,12 +1,12 @@
 Public Class frmSetup
 
-    Private Sub frmSetupCOMport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmSetup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on OK and Cancel alike, so the position is always saved.
         My.Settings.SetupWindowPosition = Me.Location
         My.Settings.Save()
     End Sub
 
-    Private Sub frmSetupCOMport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim nr As Integer = My.Computer.Ports.SerialPortNames.Count
         ' With no serial ports, nr is 0 and this makes an empty array, so both loops are skipped.
