@@ -1236,7 +1236,7 @@ Public Class frmSWRplotter
                           tmpSWRstr, _
                           ErrMsg) Then
 
-                    ' Plot the new point if the plot is enabled.
+                    ' Plot the new point.
                     chartSWR.Series(PlotNr).Points.AddXY(FreqStart, tmpSWR)
 
                     ' Print value.
@@ -1467,7 +1467,7 @@ Public Class frmSWRplotter
 
                 ' Open the .csv file and read contents.
                 Dim strFile As String = ""          ' SWR .csv file contents.
-                Dim strLines() As String            ' File split into array of lines..
+                Dim strLines() As String            ' File split into array of lines.
                 If Not ReadTextFile(dlgLoadCSV.FileName, strFile, strErrMsg) Then
 
                     ' Error reading file.
@@ -1813,7 +1813,7 @@ Public Class frmSWRplotter
 
             Dim saveCursor As System.Windows.Forms.Cursor
 
-            ' Setmouse cursor to hourglass.
+            ' Set mouse cursor to hourglass.
             saveCursor = Me.Cursor
             Me.Cursor = Cursors.WaitCursor
 
@@ -1887,7 +1887,7 @@ Public Class frmSWRplotter
             Case 4 : ItemCount = lstSWR5.Items.Count
         End Select
 
-        ' Set Y position.
+        ' Print each line of the plot's list.
         For ItemNr As Integer = 0 To ItemCount - 1
 
             ' Set x position.
