@@ -57,8 +57,9 @@ Public Class frmSWRplotter
 
         ' Any exception during startup is shown as a fatal error, and the form is closed.
         Try
-            ' Don't allow other events to fire.
             Dim strErrMsg As String = ""
+
+            ' Don't allow other events to fire.
             ' The timer stays off until setup finishes. Its tick reads tsbtnPrint and
             ' tsbtnPreview, which exist only after SetupToolStrip, and it queries the serial port,
             ' which is opened later in this method.
@@ -1132,23 +1133,22 @@ Public Class frmSWRplotter
             Dim limit2 As Double = CDbl(txtHighLimit.Text)
 
             ' Check if limits are within allowable range.
+            ' Both limits are clamped into [LowLimit, HighLimit]. On a 7.000 to 7.300 band,
+            ' entries of 6.900 and 7.400 become 7.000 and 7.300.
             limit1 = Math.Max(limit1, LowLimit)
             limit1 = Math.Min(limit1, HighLimit)
 
-            ' Both limits are clamped into [LowLimit, HighLimit]. On a 7.000 to 7.300 band,
-            ' entries of 6.900 and 7.400 become 7.000 and 7.300.
             limit2 = Math.Max(limit2, LowLimit)
             limit2 = Math.Min(limit2, HighLimit)
 
             ' Check if starting and ending frequencies are too close together.
             Do While Math.Abs(limit2 - limit1) < 0.001
                 ' Frequencies are too close together!
-
-                limit1 = Math.Max(limit1 - 0.0005, LowLimit)
                 ' Each pass moves the limits 0.0005 MHz apart on each side, staying inside the
                 ' band, until they are at least 0.001 MHz apart. For example, 7.100 and 7.100
                 ' become 7.0995 and 7.1005. The loop ends only if HighLimit - LowLimit is at least
                 ' 0.001.
+                limit1 = Math.Max(limit1 - 0.0005, LowLimit)
                 limit2 = Math.Min(limit2 + 0.0005, HighLimit)
 
             Loop
@@ -1156,10 +1156,9 @@ Public Class frmSWRplotter
             ' Sort limits.
             If limit1 > limit2 Then
                 ' Reverse the limits.
-
-                Dim tmpLimit As Double = limit1
                 ' Reversed limits are accepted and swapped here, after the gap check, which tests
                 ' only the absolute difference.
+                Dim tmpLimit As Double = limit1
                 limit1 = limit2
                 limit2 = tmpLimit
 
@@ -1198,9 +1197,9 @@ Public Class frmSWRplotter
                 chartSWR.Series(PlotNr).Points.AddXY(FreqStart, tmpSWR)
 
                 ' Print value.
+                ' Each measured point adds one chart point and one line to the matching list,
+                ' which the printout reads back.
                 Select Case PlotNr
-                    ' Each measured point adds one chart point and one line to the matching list,
-                    ' which the printout reads back.
                     Case 0 : lstSWR1.Items.Add(tmpSWRstr)
                     Case 1 : lstSWR2.Items.Add(tmpSWRstr)
                     Case 2 : lstSWR3.Items.Add(tmpSWRstr)
