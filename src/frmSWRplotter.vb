@@ -1787,8 +1787,7 @@ Public Class frmSWRplotter
             ' gives 660, 120.
             Dim wx As Integer = CInt((Screen.PrimaryScreen.WorkingArea.Width - 600) / 2)
             Dim wy As Integer = CInt((Screen.PrimaryScreen.WorkingArea.Height - 800) / 2)
-            ' Cast dlg into a PrintPreviewDialog and set the initial
-            ' dialog size.
+            ' Set the initial dialog size.
             dlg.SetDesktopBounds(wx, wy, 600, 800)
 
             ' The preview draws its page while it is shown, from the first present plot.
